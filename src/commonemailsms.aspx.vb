@@ -15,35 +15,6 @@ Public Class CommonEmailSMS
     Inherits System.Web.UI.Page
     Implements System.Web.SessionState.IRequiresSessionState
 
-    Protected WithEvents ScriptManager1 As Global.System.Web.UI.ScriptManager
-    Protected WithEvents divLoadMessage As Global.System.Web.UI.UpdateProgress
-    Protected WithEvents Span5 As Global.System.Web.UI.HtmlControls.HtmlGenericControl
-    Protected WithEvents chkEmail As Global.System.Web.UI.HtmlControls.HtmlInputRadioButton
-    Protected WithEvents Span1 As Global.System.Web.UI.HtmlControls.HtmlGenericControl
-    Protected WithEvents chkSms As Global.System.Web.UI.HtmlControls.HtmlInputRadioButton
-    Protected WithEvents Span2 As Global.System.Web.UI.HtmlControls.HtmlGenericControl
-    Protected WithEvents Span3 As Global.System.Web.UI.HtmlControls.HtmlGenericControl
-    Protected WithEvents txtLUser As Global.System.Web.UI.HtmlControls.HtmlInputText
-    Protected WithEvents Span11 As Global.System.Web.UI.HtmlControls.HtmlGenericControl
-    Protected WithEvents ddlClinic As Global.System.Web.UI.HtmlControls.HtmlSelect
-    Protected WithEvents Span4 As Global.System.Web.UI.HtmlControls.HtmlGenericControl
-    Protected WithEvents cmdRecipientType As Global.System.Web.UI.HtmlControls.HtmlSelect
-    Protected WithEvents Span6 As Global.System.Web.UI.HtmlControls.HtmlGenericControl
-    Protected WithEvents txtRecipient As Global.System.Web.UI.HtmlControls.HtmlInputText
-    Protected WithEvents hdnRecipient As Global.System.Web.UI.HtmlControls.HtmlInputHidden
-    Protected WithEvents hdnRecipientName As Global.System.Web.UI.HtmlControls.HtmlInputHidden
-    Protected WithEvents Span7 As Global.System.Web.UI.HtmlControls.HtmlGenericControl
-    Protected WithEvents txtRAddress As Global.System.Web.UI.HtmlControls.HtmlInputText
-    Protected WithEvents Span8 As Global.System.Web.UI.HtmlControls.HtmlGenericControl
-    Protected WithEvents txtSubject As Global.System.Web.UI.HtmlControls.HtmlInputText
-    Protected WithEvents Span9 As Global.System.Web.UI.HtmlControls.HtmlGenericControl
-    Protected WithEvents txtContent As Global.System.Web.UI.HtmlControls.HtmlTextArea
-    Protected WithEvents AppSearch As Global.System.Web.UI.HtmlControls.HtmlGenericControl
-    Protected WithEvents btnSend As Global.System.Web.UI.HtmlControls.HtmlButton
-    Protected WithEvents btnClear As Global.System.Web.UI.HtmlControls.HtmlButton
-    Protected WithEvents UpdatePanel1 As Global.System.Web.UI.UpdatePanel
-    Protected WithEvents form1 As Global.System.Web.UI.HtmlControls.HtmlForm
-
     Private _genFun As New GenFunction()
     Dim PatientDAL As New PatientDAL
     Private _DocBLL As New DoctorBLL

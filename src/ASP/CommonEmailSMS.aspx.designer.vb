@@ -1,5 +1,4 @@
-Namespace ASP
-Partial Public Class collection_commonemailsms_aspx
+Partial Public Class CommonEmailSMS
 
     '''<summary>
     '''ScriptManager1 control.
@@ -253,4 +252,3 @@ Partial Public Class collection_commonemailsms_aspx
     '''</remarks>
     Protected WithEvents form1 As Global.System.Web.UI.HtmlControls.HtmlForm
 End Class
-End Namespace

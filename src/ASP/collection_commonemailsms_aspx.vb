@@ -353,7 +353,7 @@ Namespace ASP
             Span11 = span
             span.ID = "Span11"
             DirectCast(span, IAttributeAccessor).SetAttribute("class", "txtStyle")
-            DirectCast(span, IAttributeAccessor).SetAttribute("style", "cursor: default; margin-left: 10px;" & vbCrLf & "                                    padding-right: 6px; padding-right: 45px; width: 62%;")
+            DirectCast(span, IAttributeAccessor).SetAttribute("style", "cursor: default; margin-left: 10px;" & vbCrLf & "                                    padding-right: 45px; width: 62%;")
             Dim parser As IParserAccessor = span
             parser.AddParsedSubObject(New LiteralControl("Clinic"))
             Return span
