@@ -1,0 +1,4 @@
+Namespace Cylaza.Sysatro.CAS.Core
+    Public Class SpecialityBLL
+    End Class
+End Namespace

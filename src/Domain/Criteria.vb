@@ -1,0 +1,4 @@
+Namespace Cylaza.Sysatro.CAS.Domain
+    Public Class Criteria
+    End Class
+End Namespace
