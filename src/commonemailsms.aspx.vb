@@ -53,10 +53,10 @@ Public Class CommonEmailSMS
                                 If Not IsNothing(Request("Mobile")) AndAlso Request("Mobile").Length > 0 Then
                                     txtRAddress.Value = Request("Mobile")
                                 Else
-                                    txtRAddress.Value = _dt.Rows(0)("PTC_MOBILE")
+                                    txtRAddress.Value = _dt.Rows(0)("PTC_MOBILE").ToString()
                                 End If
                             ElseIf Request("Mode") = "EMAIL" Then
-                                txtRAddress.Value = _dt.Rows(0)("PTC_EMAIL")
+                                txtRAddress.Value = _dt.Rows(0)("PTC_EMAIL").ToString()
                             End If
                         End If
 
@@ -216,8 +216,9 @@ Public Class CommonEmailSMS
                 End If
             End If
         Catch ex As Exception
-            ' Exceptions are only logged, so the user sees no message when sending throws.
+            ' Exceptions are logged and shown as the same failure message.
             _genFun.AddToLogFile("Method : " & System.Reflection.MethodBase.GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & System.Web.HttpContext.Current.Request.RawUrl, ex, "", "")
+            _genFun.RunScript(Me, "ShowError('Error','Error Sending Failed.');", True)
         End Try
     End Sub
     ''' <summary>

@@ -12,7 +12,7 @@ Public Class PageTests
 
     Shared Sub New()
         Execute("INSERT OR REPLACE INTO MULTI_HOSPITAL VALUES ('MH01', 'Main Clinic'), ('MH02', 'North Clinic');" &
-                "INSERT OR REPLACE INTO PATIENT VALUES ('PT000012', 'MH01', 'Asha Rao', '9800000001', 'asha@example.com'), ('PT000099', 'MH02', 'Ravi Das', '9800000002', 'ravi@example.com')")
+                "INSERT OR REPLACE INTO PATIENT VALUES ('PT000012', 'MH01', 'Asha Rao', '9800000001', 'asha@example.com'), ('PT000099', 'MH02', 'Ravi Das', '9800000002', 'ravi@example.com'), ('PT000013', 'MH01', 'Meena Iyer', NULL, NULL)")
     End Sub
 
     <Fact>
@@ -32,6 +32,9 @@ Public Class PageTests
         Assert.Contains("<option selected=""selected"" value=""MH02"">", html)
         Assert.Equal("9811111111", Field(GetPage(client, "?PtNo=PT000012&Mode=SMS&Mobile=9811111111"), "txtRAddress"))
         Assert.Equal("asha@example.com", Field(GetPage(client, "?PtNo=PT000012&Mode=EMAIL"), "txtRAddress"))
+        html = GetPage(client, "?PtNo=PT000013&Mode=EMAIL&MhCode=MH02")
+        Assert.Equal({"Meena Iyer", ""}, {Field(html, "hdnRecipientName"), Field(html, "txtRAddress")})
+        Assert.Contains("<option selected=""selected"" value=""MH02"">", html)
     End Sub
 
     <Theory>
