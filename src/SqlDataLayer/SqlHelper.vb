@@ -12,13 +12,13 @@ Namespace Cylaza.Sysatro.CAS.SqlDataLayer
             For i As Integer = 0 To values.Length - 1
                 command.Parameters.AddWithValue("@p" & i, If(values(i), DBNull.Value))
             Next
-            connection.Open()
             Return command
         End Function
 
         Public Shared Function GetDataTable(sql As String, ParamArray values() As Object) As DataTable
             Dim table As New DataTable
             Using command As SqliteCommand = CreateCommand(sql, values), connection As SqliteConnection = command.Connection
+                connection.Open()
                 Using reader As SqliteDataReader = command.ExecuteReader()
                     table.Load(reader)
                 End Using
@@ -28,6 +28,7 @@ Namespace Cylaza.Sysatro.CAS.SqlDataLayer
 
         Public Shared Function ExecuteNonQuery(sql As String, ParamArray values() As Object) As Integer
             Using command As SqliteCommand = CreateCommand(sql, values), connection As SqliteConnection = command.Connection
+                connection.Open()
                 Return command.ExecuteNonQuery()
             End Using
         End Function
