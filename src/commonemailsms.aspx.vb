@@ -130,8 +130,7 @@ Public Class CommonEmailSMS
     ''' </summary>
     <WebMethod()>
     Public Shared Function PatientNumberConvert(ByVal ptno As String) As String
-        Dim str As String = New PatientBLL().PatientNumberConvert(ptno.Trim().ToUpper())
-        Return str
+        Return New PatientBLL().PatientNumberConvert(ptno.Trim().ToUpper())
     End Function
     ''' <summary>
     ''' The checks stop at the first failure, so only one warning is shown at a time. Any state
